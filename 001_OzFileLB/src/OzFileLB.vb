@@ -373,7 +373,7 @@ Public Class OzFileLB
                             '側に括弧をつけてフォルダ表示
                             FStr = AddStr.Substring(1, AddStr.Length - 2)
                             '頭に括弧をつけてフォルダ表示
-                            FStr = "[" & AddStr.Substring(AddStr.LastIndexOf("\") + 1) & "]"
+                            FStr = "[" & IO.Path.GetFileName(AddStr) & "]"
                         Else
                             If _SortExt = True Then
                                 FStr = AddStr.Substring(AddStr.IndexOf("\\") + 1)
@@ -462,7 +462,7 @@ Public Class OzFileLB
                                         If _SelExt(0) = "" Or Array.IndexOf(_SelExt, FExt) > -1 Then
                                             If _SortExt = True Then
                                                 FList.Add(FExt + "\\" + FStr)
-                                            ElseIf _SortName Then
+                                            Else
                                                 FList.Add(FStr)
                                             End If
                                         End If
@@ -493,7 +493,7 @@ Public Class OzFileLB
                             FStr = "[" & AddStr.Substring(1, AddStr.Length - 1) & "]"
                         Else
                             If _SortExt = True Then
-                                FStr = AddStr.Substring(AddStr.IndexOf("\\") + 1)
+                                FStr = AddStr.Substring(AddStr.IndexOf("\\") + 2)
                             Else
                                 FStr = AddStr
 

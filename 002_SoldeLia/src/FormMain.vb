@@ -547,7 +547,7 @@ Partial Public Class FormMain
                 Me.Text = "SoldeLia 直接実行中"
                 Me.Refresh()
                 _PutGet()
-                _B_DirectExec.BackColor = System.Windows.Forms.SystemColors.Control
+                _B_DirectExec.BackColor = SystemColors.Control
                 Me.Text = "SoldeLia " & _CurVer
             Else
                 _Abt = True

@@ -17,7 +17,7 @@ Public Class FormReplaceVar
     End Sub
 
     Private Sub _B04_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _B04.Click
-        _ActTB.Text = Day(Today).ToString("00")
+        _ActTB.Text = Today.Day.ToString("00")
     End Sub
 
     Private Sub _B05_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _B05.Click

@@ -378,6 +378,7 @@ Partial Module Module1
       Dim _Ttl As String
       _Ttl = "SoldeLia Ver " & Assembly.GetExecutingAssembly.GetName.Version.ToString
       _Ttl = _Ttl.Substring(0, _Ttl.Length - 2)
+      _CurVer = _Ttl.Substring(9)
       _FormMain.Text = _Ttl
       _CurDef(0) = ""
       If File.Exists(_AppPath & "SoldeLia.txt") Then
@@ -627,6 +628,8 @@ Partial Module Module1
       _FormMain._StsMsg.Text = "*** 初期化終了"
       _InzDone = True
       Application.Run(_FormMain)
+      ' Mono aborts the log and progress workers, still in Monitor.Wait, at a normal exit.
+      Environment.Exit(0)
     Catch _Ex As Exception
       Call _LogOut(_Ex)
     End Try
@@ -2595,9 +2598,10 @@ Partial Module Module1
       Dim drive As String
       drives = System.IO.Directory.GetLogicalDrives()
       For Each drive In drives
-        ' tstdrv is a drive such as "C:", while GetLogicalDrives returns "C:\". A drive with no
-        ' medium fails the Exists test and counts as absent.
-        If drive.ToLower = tstdrv.ToLower & "\" Then
+        ' tstdrv is a drive such as "C:", while GetLogicalDrives returns "C:\", or the start of a
+        ' path on a root such as "/". A drive with no medium fails the Exists test and counts as
+        ' absent.
+        If drive.ToLower = tstdrv.ToLower & "\" OrElse tstdrv.StartsWith(drive) Then
           If System.IO.Directory.Exists(drive) Then
             _ChkDrv = True
             Exit Function
