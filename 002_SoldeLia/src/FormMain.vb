@@ -1128,13 +1128,13 @@ Partial Public Class FormMain
                 End If
                 SyncLock _LockObjLog '同期処理
                     Monitor.Wait(_LockObjLog) 'Waitの開始
-                End SyncLock
 
                 ' The whole queue is drained on each wake, so several lines queued before a single
                 ' pulse are all shown.
                 Do While _Q_Log.Count > 0
                     _BGW_Log.ReportProgress(0, _Q_Log.Dequeue)
                 Loop
+                End SyncLock
             Loop While Not _Cancel
         Catch ex As Exception
             _LogOut(ex)
@@ -1158,11 +1158,11 @@ Partial Public Class FormMain
 
                 SyncLock _LockObjPrg '同期処理
                     Monitor.Wait(_LockObjPrg) 'Waitの開始
-                End SyncLock
 
                 Do While _Q_Prg.Count > 0
                     _BGW_Prg.ReportProgress(0, _Q_Prg.Dequeue)
                 Loop
+                End SyncLock
             Loop While Not _Cancel
         Catch ex As Exception
             _LogOut(ex)

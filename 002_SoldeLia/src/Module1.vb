@@ -1036,9 +1036,9 @@ Partial Module Module1
         _DefAry(_Max3)._Rmt = _CurRmtFile
       ElseIf _LocPut Then
         _DefAry(_Max3)._Ope = "PUT"
-        ' A name containing ":" is taken as already absolute. C:\data\a.txt is stored as is, while
-        ' a.txt gets _CurLclDir in front.
-        If _CurLclFile.IndexOf(":") < 0 Then
+        ' A rooted name is taken as already absolute. C:\data\a.txt is stored as is, while a.txt
+        ' gets _CurLclDir in front.
+        If Not Path.IsPathRooted(_CurLclFile) Then
           _DefAry(_Max3)._Loc = _CurLclDir & _CurLclFile
         Else
           _DefAry(_Max3)._Loc = _CurLclFile
@@ -1046,7 +1046,7 @@ Partial Module Module1
         _DefAry(_Max3)._Rmt = _CurRmtDir
       ElseIf _LocMil Then
         _DefAry(_Max3)._Ope = "MIL"
-        If _CurLclFile.IndexOf(":") < 0 Then
+        If Not Path.IsPathRooted(_CurLclFile) Then
           _DefAry(_Max3)._Loc = _CurLclDir & _CurLclFile
         Else
           _DefAry(_Max3)._Loc = _CurLclFile
@@ -1569,7 +1569,7 @@ Partial Module Module1
         Next
         For _Pos3 = 0 To _RmtDirCnt
           _WkStr = _
-            _TmpLclDir & "\" & _AllRmtDir(_Pos3).Substring(Len(_WkRmtDir) + 1).Replace("/", "\")
+            _TmpLclDir & Path.DirectorySeparatorChar & _AllRmtDir(_Pos3).Substring(Len(_WkRmtDir) + 1).Replace("/", Path.DirectorySeparatorChar)
           If Array.IndexOf(_AllLclDir, _WkStr) = -1 Then
             _RmvRmtDir(_Pos3) = True
           Else
@@ -1578,7 +1578,7 @@ Partial Module Module1
         Next
         For _Pos4 = 0 To _RmtFileCnt
           _WkStr = _
-          _TmpLclDir & "\" & _AllRmtFile(_Pos4).Substring(Len(_WkRmtDir) + 1).Replace("/", "\")
+          _TmpLclDir & Path.DirectorySeparatorChar & _AllRmtFile(_Pos4).Substring(Len(_WkRmtDir) + 1).Replace("/", Path.DirectorySeparatorChar)
           ' A remote file is kept whenever a local file with the same relative path exists, even
           ' one outside _LclMask. Only the upload pass applies the mask.
           If Array.IndexOf(_AllLclFile, _WkStr) = -1 Then

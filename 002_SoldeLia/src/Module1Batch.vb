@@ -103,14 +103,14 @@ Partial Module Module1
   ''' </summary>
   Public Sub _MakFileList()
     Try
-      Dim _Dir As String = Path.GetFullPath(_CurLclDir)
+      Dim _Dir As String = _CurLclDir
       Dim _Dirs() As String = Directory.GetDirectories(_Dir)
       Dim _Files() As String = Directory.GetFiles(_Dir)
       Array.Sort(_Dirs)
       Array.Sort(_Files)
       _FormMain._Fm1Suspend()
       _FormMain._LVLclClr()
-      If Path.GetPathRoot(_Dir) <> _Dir Then
+      If Path.GetPathRoot(_Dir).TrimEnd("\"c, "/"c) <> _Dir.TrimEnd("\"c, "/"c) Then
         _FormMain._LVLclAdd("..", "<DIR>", "", 0)
       End If
       For Each _Str As String In _Dirs
@@ -216,7 +216,7 @@ Partial Module Module1
       If _Def._Ope = "PUT" OrElse _Def._Ope = "MIL" Then
         ' C:\data\ は _LclMask、C:\data\*.txt はそのパターン、C:\data\sub はフォルダ
         _Name = _Loc.Substring(_Loc.LastIndexOfAny("\/".ToCharArray) + 1)
-        _Dir = _Loc.Substring(0, Math.Max(_Loc.Length - _Name.Length - 1, 0))
+        _Dir = Path.GetFullPath(_Loc.Substring(0, Math.Max(_Loc.Length - _Name.Length - 1, 0)))
         If _Name = "" Then
           _Type = ""
           _Name = _LclMask

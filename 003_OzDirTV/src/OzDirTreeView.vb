@@ -116,8 +116,6 @@ Public Class OzDirTreeView
     'サブフォルダ読込
     Private Sub _Fill(ByVal _Node As TreeNode)
         Try
-            ' Only a node that still holds its dummy is read.
-            If _Node.Nodes.Count <> 1 OrElse Not _Node.Nodes(0).Tag Is Nothing Then Exit Sub
             _Node.Nodes.Clear()
             Dim _Dir As String = _Target(_Node)
             For Each _Sub As String In Directory.GetDirectories(_Dir)

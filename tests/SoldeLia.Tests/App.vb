@@ -23,6 +23,8 @@ Public Module App
              _CurVer = "Ver 1.0.0"
              _FormMain.Show()
            End Sub)
+    ' Shown starts the timer for the job of /j, and its first tick stops it.
+    Threading.Thread.Sleep(1000)
   End Sub
 
   Public Sub WriteSjis(ByVal _Name As String, ByVal ParamArray _Lines() As String)

@@ -86,6 +86,16 @@ Public Module Ui
       _Thr.SetApartmentState(ApartmentState.STA)
       _Thr.Start()
       _Ready.WaitOne()
+      ' The forms go with their thread before the runtime ends.
+      AddHandler AppDomain.CurrentDomain.ProcessExit, Sub()
+                                                        _Ctl.Invoke(New Action(Sub()
+                                                                                 For Each _F As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                                                                   _F.Dispose()
+                                                                                 Next
+                                                                                 Application.ExitThread()
+                                                                               End Sub))
+                                                        _Thr.Join(5000)
+                                                      End Sub
     End SyncLock
   End Sub
 
