@@ -187,7 +187,7 @@ Public Class FormTests
             End Function)
     Ui.Run(Sub() _Dlg.DialogResult = DialogResult.Cancel)
     Dim _Log As String = Path.Combine(Dir, "SoldeLia_" & Today.ToString("yyMMdd") & ".log")
-    WaitFor(Function() File.Exists(_Log))
+    WaitFor(Function() File.Exists(_Log) AndAlso File.ReadAllLines(_Log).Length = 2)
     Dim _Lines() As String = File.ReadAllLines(_Log)
     Assert.Matches("^0001 \d\d:\d\d:\d\d --> PASS$", _Lines(0))
     Assert.Matches("^0002 \d\d:\d\d:\d\d <-- 230 ok$", _Lines(1))

@@ -77,7 +77,6 @@ Public Class FtpTests
              _F.Controls.OfType(Of TextBox).First.Text = _Text
              _F.AcceptButton.PerformClick()
            End Sub)
-    WaitFor(Function() OpenForm(_Title) Is Nothing)
   End Sub
 
   <Fact>
@@ -121,10 +120,12 @@ Public Class FtpTests
     Click(_FormMain._B_Con)
     Ui.Post(Sub() Fire(_FormMain._B_MkDirRemote, "Click"))
     Answer("作成するﾃﾞｨﾚｸﾄﾘ名を入力して下さい", "neu")
+    WaitFor(Function() Items(_FormMain._LV_RemoteDir).Contains("neu <DIR>"))
     Assert.True(Directory.Exists(Srv("pub", "neu")))
     SelectRows(_FormMain._LV_RemoteDir, "r.txt")
     Ui.Post(Sub() Fire(_FormMain._B_RenRemote, "Click"))
     Answer("変更するﾌｧｨﾙ名を入力して下さい", "s.txt")
+    WaitFor(Function() Items(_FormMain._LV_RemoteDir).Contains("s.txt 3"))
     Assert.True(File.Exists(Srv("pub", "s.txt")))
     SelectRows(_FormMain._LV_RemoteDir, "in", "s.txt")
     Click(_FormMain._B_DelRemote)

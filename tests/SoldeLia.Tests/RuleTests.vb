@@ -6,6 +6,10 @@ Imports Xunit
 ''' </summary>
 Public Class RuleTests
 
+  Public Sub New()
+    App.Start()
+  End Sub
+
   <Fact>
   Public Sub ListLinesOfBothForms()
     Assert.Equal(235, _SpltSize("12-16-94   11:10AM                 235 Final_Report.txt"))
