@@ -317,6 +317,9 @@ Public Class FtpTests
       File.WriteAllText(Path.Combine(_Long.Root, "a.txt"), "a")
       File.WriteAllText(Path.Combine(_Long.Root, "b.log"), "b")
       Assert.EndsWith(" a.txt", Assert.Single(_Ftp.GetFileList("*.txt")))
+      _RqPASV = True
+      Assert.Equal(2, _Ftp.GetFileList("").Length)
+      _RqPASV = False
       Assert.Equal(File.GetLastWriteTime(Path.Combine(_Long.Root, "a.txt")).ToString("yyyyMMddHHmmss"), _Ftp.GetFileDate("a.txt").ToString("yyyyMMddHHmmss"))
       _Ftp.CloseConnection()
       Assert.False(_Ftp.Login("127.0.0.1", _Long.Port.ToString, "user", "wrong"))

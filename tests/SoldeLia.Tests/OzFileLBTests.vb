@@ -119,6 +119,8 @@ Public Class OzFileLBTests
              Assert.Equal("[sub]|b.log|日本語.txt", Items(_LB))
              _LB.OzSortByExtension = False
              Assert.Equal(3, _LB.Items.Count)
+             _LB.OzSelectedItem = "b.log"
+             Assert.Equal(_Zip & "::\b.log", _LB.OzSelectedItem)
              _LB.OzDirectory = _Zip & "::\sub"
              Assert.Equal("c.txt", Items(_LB))
            End Sub)
