@@ -1,4 +1,3 @@
-Imports System.Threading
 Imports System.IO
 Imports System.Media
 
@@ -35,10 +34,14 @@ Partial Module Module1
     Catch _Ex As Exception
       Call _LogOut(_Ex)
     End Try
-    If Not _IsConnect Then
-      _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._Fm1Sts), "*** <<警告>> 接続できません <" & _CurRmtHst & ">")
-      _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._AddLog), " *** 接続できません <" & _CurRmtHst & "><" & _CurAdr & "><" & _CurPort & ">")
-    End If
+    Try
+      If Not _IsConnect Then
+        _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._Fm1Sts), "*** <<警告>> 接続できません <" & _CurRmtHst & ">")
+        _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._AddLog), " *** 接続できません <" & _CurRmtHst & "><" & _CurAdr & "><" & _CurPort & ">")
+      End If
+    Catch _Ex As Exception
+      Call _LogOut(_Ex)
+    End Try
   End Sub
 
   Public Sub _DisCon()
