@@ -82,7 +82,7 @@ Partial Module Module1
         ' 05-20-97  03:45PM       <DIR>          pub
         ' drwsrwsr-x   2 ftp      public       120 Jun  7  1996 pub
         If _Tok(1).IndexOf(":") > -1 Then
-          _Name = Trim(_Str.Substring(_Str.IndexOf(_Tok(2), _Str.IndexOf(_Tok(1)) + _Tok(1).Length) + _Tok(2).Length))
+          _Name = Trim(_Str.Substring(_Str.IndexOf(_Tok(2)) + _Tok(2).Length))
         Else
           _Name = Trim(_Str.Substring(_Str.IndexOf(_Tok(5)) + 13))
         End If
@@ -257,7 +257,8 @@ Partial Module Module1
   End Sub
 
   ''' <summary>
-  ''' Ends a batch or a direct run, from any thread; a second call changes nothing more.
+  ''' Ends a batch or a direct run, from any thread. A second call only logs the end again: the
+  ''' program is ended (/t) once.
   ''' </summary>
   Public Sub _BatEnd()
     Try

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Text
 
 ''' <summary>
 ''' Event data for OzDirectoryChanged. For a shortcut node DirectoryLink is True and LinkDirectory
@@ -123,9 +122,8 @@ Public Class OzDirTreeView
             Next
             ' フォルダへのショートカット
             For Each _Lnk As String In Directory.GetFiles(_Dir, "*.lnk")
-                If Directory.Exists(CType(_Shell.CreateShortcut(_Lnk), IWshRuntimeLibrary.IWshShortcut).TargetPath) Then
-                    _Node.Nodes.Add(_NewNode(Path.GetFileName(_Lnk), _Lnk))
-                End If
+                Dim _LnkNode As TreeNode = _NewNode(Path.GetFileName(_Lnk), _Lnk)
+                If Directory.Exists(_Target(_LnkNode)) Then _Node.Nodes.Add(_LnkNode)
             Next
         Catch ex As Exception
             _LogOut(ex)
@@ -134,10 +132,10 @@ Public Class OzDirTreeView
 
     ' Opens the tree down to _Full, one level at a time.
     Private Function _FindNode(ByVal _Nodes As TreeNodeCollection, ByVal _Full As String) As TreeNode
-        Dim _Sep As String = Path.DirectorySeparatorChar
+        Dim _Sep As Char = Path.DirectorySeparatorChar
         For Each _Node As TreeNode In _Nodes
-            Dim _Path As String = CStr(_Node.Tag).TrimEnd(Path.DirectorySeparatorChar)
-            If String.Compare(_Path, _Full.TrimEnd(Path.DirectorySeparatorChar), True) = 0 Then Return _Node
+            Dim _Path As String = CStr(_Node.Tag).TrimEnd(_Sep)
+            If String.Compare(_Path, _Full.TrimEnd(_Sep), True) = 0 Then Return _Node
             If _Full.StartsWith(_Path & _Sep, StringComparison.OrdinalIgnoreCase) Then
                 _Fill(_Node)
                 _Node.Expand()
