@@ -826,6 +826,11 @@ Partial Public Class FormMain
 
     Public Sub _AddLog(ByVal _Text As String)
         Try
+            ' From the batch thread the line is handed to the UI thread, which alone draws the list.
+            If Me.InvokeRequired Then
+                Me.Invoke(New _DlgStr(AddressOf _AddLog), _Text)
+                Exit Sub
+            End If
             _Text = Trim(_Text)
             If _Text <> "" Then
                 ' Everything after the PASS keyword is cut so the password never reaches the log.
@@ -858,6 +863,18 @@ Partial Public Class FormMain
         Catch ex As Exception
             _LogOut(ex)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Resets the progress bar to 0 of _Max, on the UI thread. An invalid _Max throws to the caller.
+    ''' </summary>
+    Public Sub _PrgRst(ByVal _Max As Integer)
+        If Me.InvokeRequired Then
+            Me.Invoke(New _DlgInt(AddressOf _PrgRst), _Max)
+        Else
+            _StsPrgB.Maximum = _Max
+            _StsPrgB.Value = 0
+        End If
     End Sub
 
     ''' <summary>

@@ -1466,12 +1466,11 @@ Partial Module Module1
       _FormMain._AddLog(" *** <" & _File & ">PUT<" & _TmpRmtDir & ">")
       ' CInt overflows for files of 2,147,483,648 bytes or more. Such a file throws here, is
       ' logged, and is not uploaded.
-      _FormMain._StsPrgB.Maximum = CInt(New FileInfo(_File).Length)
-      _FormMain._StsPrgB.Value = 0
+      _FormMain._PrgRst(CInt(New FileInfo(_File).Length))
       _InWork = True
       _Ftp.SetDirectory(_TmpRmtDir)
       _Ftp.UploadFile(_TmpLclDir & "\" & _TmpLclFile)
-      _FormMain._StsPrgB.Value = 0
+      _FormMain._PrgRst(0)
       _InWork = False
     Catch _Ex As Exception
       Call _LogOut(_Ex)
@@ -1741,8 +1740,7 @@ Partial Module Module1
     Try
       Dim _File As String = _TmpLclDir & "\" & _TmpLclFile
       _FormMain._AddLog(" *** <" & _File & ">MIL<" & _TmpRmtDir & ">")
-      _FormMain._StsPrgB.Maximum = CInt(New FileInfo(_File).Length)
-      _FormMain._StsPrgB.Value = 0
+      _FormMain._PrgRst(CInt(New FileInfo(_File).Length))
       _InWork = True
       _Thr = New Thread(AddressOf _MilThr)
       _Thr.IsBackground = True
@@ -1750,7 +1748,7 @@ Partial Module Module1
       ' Join blocks this call until the upload ends, so callers cannot move on and reassign the
       ' shared _Tmp* fields that _MilThr reads.
       _Thr.Join()
-      _FormMain._StsPrgB.Value = 0
+      _FormMain._PrgRst(0)
       _Thr = Nothing
       _InWork = False
     Catch _Ex As Exception
@@ -1951,12 +1949,11 @@ Partial Module Module1
       ' A size of -1, which _MilSub treats as an absent file, is rejected by the Maximum setter,
       ' and sizes beyond the Integer range overflow in CInt. Either way the file is logged and not
       ' downloaded.
-      _FormMain._StsPrgB.Maximum = CInt(_Ftp.GetFileSize(_File))
-      _FormMain._StsPrgB.Value = 0
+      _FormMain._PrgRst(CInt(_Ftp.GetFileSize(_File)))
       _InWork = True
       _Ftp.SetDirectory(_TmpRmtDir)
       _Ftp.DownloadFile(_TmpRmtDir, _TmpRmtFile, _TmpLclDir)
-      _FormMain._StsPrgB.Value = 0
+      _FormMain._PrgRst(0)
       _InWork = False
     Catch _Ex As Exception
       Call _LogOut(_Ex)
@@ -2117,15 +2114,14 @@ Partial Module Module1
       _FormMain._AddLog(" *** <" & _TmpLclDir & ">MOV<" & _File & ">")
       ' Same size limits as _GetThrStr. A throw here happens before the download, so nothing is
       ' deleted on the server.
-      _FormMain._StsPrgB.Maximum = CInt(_Ftp.GetFileSize(_File))
-      _FormMain._StsPrgB.Value = 0
+      _FormMain._PrgRst(CInt(_Ftp.GetFileSize(_File)))
       _InWork = True
       _Ftp.SetDirectory(_TmpRmtDir)
       _Ftp.DownloadFile(_TmpRmtDir, _TmpRmtFile, _TmpLclDir)
       ' The delete runs only when DownloadFile returns normally. An exception goes to Catch and
       ' the remote file stays.
       _Ftp.DeleteFile(_TmpRmtDir & "/" & _TmpRmtFile)
-      _FormMain._StsPrgB.Value = 0
+      _FormMain._PrgRst(0)
       _InWork = False
     Catch _Ex As Exception
       Call _LogOut(_Ex)
