@@ -151,8 +151,8 @@ Partial Public Class FormMain
                 _CurLclDir = e.SelectedDirectory
             End If
             ' Later code appends file names directly to _CurLclDir, so it must end with a
-            ' backslash.
-            If _CurLclDir.EndsWith("\") = False Then _CurLclDir += "\"
+            ' backslash, or with the "/" of a root such as "/".
+            If _CurLclDir.EndsWith("\") = False AndAlso _CurLclDir.EndsWith("/") = False Then _CurLclDir += "\"
             _CurLclFile = ""
             _MakFileList()
         Catch ex As Exception

@@ -513,11 +513,11 @@ Partial Module Module1
                   Case "Current Job", "Selected Job" ' 選択されたジョブ
                     _CurJob = _Str2
                   Case "Current Folder", "Selected Folder" ' 選択されたフォルダ
-                    If _ChkDrv(Trim(_Str2.Substring(0, 2))) Then
+                    If _ChkDrv(Trim(Left(_Str2, 2))) Then
                       _FormMain._TV_Local.OzSelectedDirectory = Trim(_Str2)
                       _CurLclDir = Trim(_Str2)
                       _CurLclFile = ""
-                      If Not _CurLclDir.EndsWith("\") Then
+                      If Not _CurLclDir.EndsWith("\") AndAlso Not _CurLclDir.EndsWith("/") Then
                         _CurLclDir = _CurLclDir & "\"
                       End If
                       Call _MakFileList()
@@ -1087,8 +1087,8 @@ Partial Module Module1
           Else
             .WriteLine("Selected Job=")
           End If
-          ' The folder is always saved with a trailing backslash.
-          If _FormMain._TV_Local.OzSelectedDirectory.EndsWith("\") Then
+          ' The folder is always saved with a trailing backslash, a root such as "/" as it is.
+          If _FormMain._TV_Local.OzSelectedDirectory.EndsWith("\") OrElse _FormMain._TV_Local.OzSelectedDirectory.EndsWith("/") Then
             .WriteLine("Selected Folder=" & Trim(_FormMain._TV_Local.OzSelectedDirectory))
           Else
             .WriteLine("Selected Folder=" & Trim(_FormMain._TV_Local.OzSelectedDirectory & "\"))
@@ -2225,7 +2225,7 @@ Partial Module Module1
 
   Public Sub _LclDirChk()
     Try
-      If Not _CurLclDir.EndsWith("\") Then
+      If Not _CurLclDir.EndsWith("\") AndAlso Not _CurLclDir.EndsWith("/") Then
         _CurLclDir = _CurLclDir & "\"
       End If
     Catch _Ex As Exception

@@ -150,6 +150,12 @@ Public Class OzDirTreeView
         MyBase.OnBeforeExpand(e)
     End Sub
 
+    ' Windows のツリーと同じく、選択がなければ最初のドライブを選択する
+    Protected Overrides Sub OnHandleCreated(ByVal e As EventArgs)
+        MyBase.OnHandleCreated(e)
+        If Me.SelectedNode Is Nothing AndAlso Me.Nodes.Count > 0 Then Me.SelectedNode = Me.Nodes(0)
+    End Sub
+
     Protected Overrides Sub OnAfterSelect(ByVal e As TreeViewEventArgs)
         MyBase.OnAfterSelect(e)
         Try

@@ -85,4 +85,19 @@ Public Class ProcessTests
     End Using
   End Sub
 
+  <Fact>
+  Public Sub S1_SecondStartAfterNoFolderWasChosenRunsItsJob()
+    Using _Srv As New FtpServer
+      Dim _Lcl As String = NewDir()
+      File.WriteAllText(Path.Combine(_Lcl, "a.txt"), "a")
+      Write("リモートホスト.txt", "local,127.0.0.1," & _Srv.Port & ",user,pass,/")
+      Write("ジョブリスト.txt", "[j]," & _Dir & "\job.txt")
+      Write("job.txt", _Lcl & "\,PUT,local,/")
+      Run("/jj /t")
+      File.Delete(Path.Combine(_Srv.Root, "a.txt"))
+      Run("/jj /t")
+      Assert.Equal("a", File.ReadAllText(Path.Combine(_Srv.Root, "a.txt")))
+    End Using
+  End Sub
+
 End Class
