@@ -381,6 +381,11 @@ Partial Module Module1
       _CurVer = _Ttl.Substring(9)
       _FormMain.Text = _Ttl
       _CurDef(0) = ""
+      ' Mono scales the form from AutoScaleBaseSize on Load, after the saved sizes read below: it is
+      ' scaled once here instead, and the panes follow the window.
+      _FormMain.Scale(Form.GetAutoScaleSize(_FormMain.Font).Width / _FormMain.AutoScaleBaseSize.Width, Form.GetAutoScaleSize(_FormMain.Font).Height / _FormMain.AutoScaleBaseSize.Height)
+      _FormMain.AutoScale = False
+      _FormMain.AutoSize = False
       If File.Exists(_AppPath & "SoldeLia.txt") Then
         ' IniファイルからのOzFTPの設定読込
         _FormMain._StsMsg.Text = "*** SoldeLia.txt読込中"
@@ -626,6 +631,10 @@ Partial Module Module1
       _FormMain._SC08.SplitterDistance = 23
       _FormMain._SC09.SplitterDistance = 33
       _FormMain._StsMsg.Text = "*** 初期化終了"
+      ' Mono sizes a dialog before its caption is set, and would take the caption off its client area.
+      For Each _Frm As Form In New Form() {_FormManageRemort, _FormManageJob, _FormManageDef, _FormIniEdit, _FormRepeatOpt, _FormLimitOpt, _FormReplaceVar, _FormOpt}
+        _Frm.ClientSize = _Frm.ClientSize
+      Next
       _InzDone = True
       Application.Run(_FormMain)
       ' Mono aborts the log and progress workers, still in Monitor.Wait, at a normal exit.
