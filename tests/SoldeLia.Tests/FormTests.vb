@@ -11,18 +11,25 @@ Public Class FormTests
     App.Start()
   End Sub
 
+  ' The host and job lists as a fresh build ships them, with only their *追加* rows.
+  Private Sub CopyShipped(ByVal _Name As String)
+    File.Copy(Path.Combine(Path.GetDirectoryName(GetType(clsFTP).Assembly.Location), _Name), Path.Combine(Dir, _Name), True)
+  End Sub
+
   <Fact>
   Public Sub S3_HostsAreAddedEditedAndDeleted()
-    WriteSjis("リモートホスト.txt", "a,localhost,21,u,p,/", "*追加*,address,21,usr,password,/")
+    CopyShipped("リモートホスト.txt")
     Ui.Run(Sub()
              _ReadRmt()
-             _FormMain._LB_RemoteList.SelectedItem = "*追加*"
-             Fire(_FormMain._LB_RemoteList, "DoubleClick")
-             Assert.Equal("21", _FormManageRemort._TB_RemotePort.Text)
-             _FormManageRemort._TB_RemoteName.Text = "b"
-             _FormManageRemort._TB_RemoteAddress.Text = "localhost"
-             _FormManageRemort._TB_RemoteUser.Text = "v"
-             Fire(_FormManageRemort._B_RmtOK, "Click")
+             For Each _Name As String In {"a", "b"}
+               _FormMain._LB_RemoteList.SelectedItem = "*追加*"
+               Fire(_FormMain._LB_RemoteList, "DoubleClick")
+               Assert.Equal("21", _FormManageRemort._TB_RemotePort.Text)
+               _FormManageRemort._TB_RemoteName.Text = _Name
+               _FormManageRemort._TB_RemoteAddress.Text = "localhost"
+               _FormManageRemort._TB_RemoteUser.Text = "v"
+               Fire(_FormManageRemort._B_RmtOK, "Click")
+             Next
              Assert.Equal("a|b|*追加*", Items(_FormMain._LB_RemoteList))
              _FormMain._LB_RemoteList.SelectedItem = "b"
              Fire(_FormMain._LB_RemoteList, "DoubleClick")
@@ -40,30 +47,32 @@ Public Class FormTests
   Public Sub S4_JobsAreAddedWithTheirFilePickedEditedAndDeleted()
     Dim _Jobs As String = NewDir()
     File.WriteAllText(Path.Combine(_Jobs, "x.log"), "")
+    File.WriteAllText(Path.Combine(_Jobs, "a.txt"), "")
     File.WriteAllText(Path.Combine(_Jobs, "new.txt"), "/tmp\,PUT,h,/r")
-    WriteSjis("ジョブリスト.txt", "[a]," & _Jobs & "\a.txt", "*追加*,_")
-    File.WriteAllText(Path.Combine(_Jobs, "a.txt"), "/tmp\,GET,h,/r/f")
+    CopyShipped("ジョブリスト.txt")
     Ui.Run(Sub()
              _ReadJob()
+             For Each _Name As String In {"a", "new"}
+               _FormMain._LB_JobList.ClearSelected()
+               _FormMain._LB_JobList.SelectedItem = "*追加*"
+               Fire(_FormMain._LB_JobList, "DoubleClick")
+               _FormManageJob._TB_JobName.Text = "[" & _Name & "]"
+               _FormManageJob._TV_Job.OzSelectedDirectory = _Jobs
+               Assert.Equal("a.txt|new.txt", Items(_FormManageJob._LB_JobFileList))
+               _FormManageJob._LB_JobFileList.OzSelectedItem = _Name & ".txt"
+               Assert.Equal(_Jobs & "\" & _Name & ".txt", _FormManageJob._TB_JobFile.Text)
+               Fire(_FormManageJob._B_JobOK, "Click")
+             Next
+             Assert.Equal("[a]|[new]|*追加*", Items(_FormMain._LB_JobList))
+             File.WriteAllText(Path.Combine(_Jobs, "a.txt"), "/tmp\,GET,h,/r/f")
+             _FormMain._LB_JobList.ClearSelected()
              _FormMain._LB_JobList.SelectedItem = "[a]"
              Assert.Equal("/tmp\ ＜ h /r/f", Items(_FormMain._LV_DefList))
-             _FormMain._LB_JobList.ClearSelected()
-             _FormMain._LB_JobList.SelectedItem = "*追加*"
-             Fire(_FormMain._LB_JobList, "DoubleClick")
-             _FormManageJob._TB_JobName.Text = "[b]"
-             _FormManageJob._TV_Job.OzSelectedDirectory = _Jobs
-             Assert.Equal("a.txt|new.txt", Items(_FormManageJob._LB_JobFileList))
-             _FormManageJob._LB_JobFileList.OzSelectedItem = "new.txt"
-             Assert.Equal(_Jobs & "\new.txt", _FormManageJob._TB_JobFile.Text)
-             Fire(_FormManageJob._B_JobOK, "Click")
-             Assert.Equal("[a]|[b]|*追加*", Items(_FormMain._LB_JobList))
-             _FormMain._LB_JobList.ClearSelected()
-             _FormMain._LB_JobList.SelectedItem = "[a]"
              Fire(_FormMain._LB_JobList, "DoubleClick")
              _FormManageJob._TB_JobName.Text = "[c]"
              Fire(_FormManageJob._B_JobOK, "Click")
              _FormMain._LB_JobList.ClearSelected()
-             _FormMain._LB_JobList.SelectedItem = "[b]"
+             _FormMain._LB_JobList.SelectedItem = "[new]"
              Fire(_FormMain._LB_JobList, "DoubleClick")
              Fire(_FormManageJob._B_JobDel, "Click")
            End Sub)
