@@ -86,8 +86,9 @@ Public Class OzFileLB
 
                 _SelDir = Value
                 ' The trailing "\" is dropped because selected paths are built as folder + "\" +
-                ' name, so "C:\data\" becomes "C:\data".
-                If _SelDir.EndsWith("\") Then
+                ' name, so "C:\data\" becomes "C:\data". A drive root such as "C:\" keeps it, since
+                ' "C:" alone is the drive's current folder.
+                If _SelDir.EndsWith("\") AndAlso _SelDir.Length > 3 Then
                     _SelDir = _SelDir.Substring(0, _SelDir.Length - 1)
                 End If
                 'フォルダ変更後のファイル一覧取得
@@ -108,7 +109,7 @@ Public Class OzFileLB
         End Get
         Set(ByVal Value() As String)
             Try
-                ReDim _SelExt(Value.Length - 1)
+                If Not Value Is Nothing Then ReDim _SelExt(Value.Length - 1)
                 _SelExt = Value
                 ' A Nothing or empty list leaves one empty slot. In VB, Nothing = "" is True, so
                 ' _SelExt(0) = "" then means no extension filter.
@@ -334,7 +335,7 @@ Public Class OzFileLB
                         ElseIf _DirOnly = False AndAlso IO.File.Exists(_Shcut.TargetPath) = True Then
                             '参照先がファイルの場合
                             '拡張子を切り出す
-                            Dim targetExt As String = System.IO.Path.GetExtension(_Shcut.TargetPath)
+                            Dim targetExt As String = System.IO.Path.GetExtension(_Shcut.TargetPath).ToLower
                             '拡張子が空または配列インデックスが-1より大きい場合該当拡張子と判断
                             If _SelExt(0) = "" Or Array.IndexOf(_SelExt, targetExt) > -1 Then
                                 If _SortExt Then

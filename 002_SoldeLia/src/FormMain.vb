@@ -29,7 +29,8 @@ Partial Public Class FormMain
     End Sub
     ''' <summary>
     ''' Ctrl+Enter opens the raw text file behind the pane that last took focus in the editor
-    ''' dialog. _ActPain is 1 for hosts, 2 for jobs and 3 for definitions.
+    ''' dialog. _ActPain is 1 for hosts, 2 for jobs and 3 for definitions. Other keys go to the
+    ''' base class.
     ''' </summary>
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         Dim _Line As String
@@ -38,9 +39,9 @@ Partial Public Class FormMain
                 _WkTxt = ""
                 Select Case _ActPain
                     Case 1
-                        _WkFile = "リモートホスト.txt"
+                        _WkFile = _AppPath & "リモートホスト.txt"
                     Case 2
-                        _WkFile = "ジョブリスト.txt"
+                        _WkFile = _AppPath & "ジョブリスト.txt"
                     Case 3
                         _WkFile = _CurDef(0)
                         ' For definitions, exactly one selected job is required; otherwise the key
@@ -65,6 +66,7 @@ Partial Public Class FormMain
         Catch ex As Exception
             _LogOut(ex)
         End Try
+        Return MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
     ''' <summary>
@@ -191,7 +193,7 @@ Partial Public Class FormMain
             ' Editing is refused while a transfer or a batch is running.
             If _SfEx Or _BatEx Then Exit Sub
             ReDim _CurDef(0)
-            _CurDef(0) = _JobAry(_LB_JobList.SelectedIndex + 1)._Ttl
+            _CurDef(0) = _JobAry(_LB_JobList.SelectedIndex + 1)._File
             ' "*追加*" is the add-new row. It sets _NewDef and leaves the job form's fields as they
             ' are.
             If _LB_JobList.SelectedItem.ToString = "*追加*" Then
@@ -371,7 +373,7 @@ Partial Public Class FormMain
                 _WkIF = New FileInfo(_CurLclDir.Substring(0, Len(_CurLclDir) - 3))
                 _CurLclDir = _WkIF.Directory.ToString
             End If
-            _TV_Local.OzSelectedDirectory = _LV_LocalFile.SelectedItems(0).SubItems(0).Text
+            _TV_Local.OzSelectedDirectory = _CurLclDir
             _MakFileList()
         Catch ex As Exception
             _LogOut(ex)
@@ -775,7 +777,7 @@ Partial Public Class FormMain
                 Case "_LB_JobList"
                     If _LB_JobList.SelectedIndices.Count > 0 Then
                         ReDim _CurDef(0)
-                        _CurDef(0) = _JobAry(_LB_JobList.SelectedIndex + 1)._Ttl
+                        _CurDef(0) = _JobAry(_LB_JobList.SelectedIndex + 1)._File
                         If _LB_JobList.SelectedItem.ToString = "*追加*" Then
                             _NewDef = True
                         Else
@@ -1127,10 +1129,11 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' Runs for the life of the form. Each pass sleeps in Monitor.Wait until another thread pulses
-    ''' _LockObjLog. It then hands every queued line to ReportProgress, which raises ProgressChanged
-    ''' on the thread that started the worker. CancellationPending is checked only at the top of a
-    ''' pass, so a cancel request is seen only after the next pulse wakes the wait.
+    ''' Runs for the life of the form. A pass that finds the queue empty sleeps in Monitor.Wait
+    ''' until another thread pulses _LockObjLog. It then hands every queued line to ReportProgress,
+    ''' which raises ProgressChanged on the thread that started the worker. CancellationPending is
+    ''' checked only at the top of a pass, so a cancel request is seen only after the next pulse
+    ''' wakes the wait.
     ''' </summary>
     Private Sub _BGW_Log_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles _BGW_Log.DoWork
         Dim _Cancel As Boolean
@@ -1144,7 +1147,7 @@ Partial Public Class FormMain
                     Exit Do
                 End If
                 SyncLock _LockObjLog '同期処理
-                    Monitor.Wait(_LockObjLog) 'Waitの開始
+                    If _Q_Log.Count = 0 Then Monitor.Wait(_LockObjLog) 'Waitの開始
 
                 ' The whole queue is drained on each wake, so several lines queued before a single
                 ' pulse are all shown.
@@ -1174,7 +1177,7 @@ Partial Public Class FormMain
                 End If
 
                 SyncLock _LockObjPrg '同期処理
-                    Monitor.Wait(_LockObjPrg) 'Waitの開始
+                    If _Q_Prg.Count = 0 Then Monitor.Wait(_LockObjPrg) 'Waitの開始
 
                 Do While _Q_Prg.Count > 0
                     _BGW_Prg.ReportProgress(0, _Q_Prg.Dequeue)

@@ -849,7 +849,7 @@ Partial Module Module1
         End Using
       Else
         For _Const = 1 To _Max2
-          If _JobAry(_Const)._Ttl = _CurDef(0) Then
+          If _JobAry(_Const)._File = _CurDef(0) Then
             _JobAry(_Const)._Ttl = Trim(_FormManageJob._TB_JobName.Text)
             _JobAry(_Const)._File = Trim(_FormManageJob._TB_JobFile.Text)
             Exit For
@@ -876,7 +876,7 @@ Partial Module Module1
         Exit Sub
       End If
       For _Const = 1 To _Max2
-        If _JobAry(_Const)._Ttl = _CurDef(0) Then
+        If _JobAry(_Const)._File = _CurDef(0) Then
           _JobAry(_Const)._Ttl = ""
           _JobAry(_Const)._File = ""
           Exit For

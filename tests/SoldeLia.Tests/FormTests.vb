@@ -69,6 +69,8 @@ Public Class FormTests
              _FormMain._LB_JobList.SelectedItem = "[a]"
              Assert.Equal("/tmp\ ＜ h /r/f", Items(_FormMain._LV_DefList))
              Fire(_FormMain._LB_JobList, "DoubleClick")
+             ' Under Mono a double-click on the selected row raises SelectedIndexChanged again.
+             Fire(_FormMain._LB_JobList, "SelectedIndexChanged")
              _FormManageJob._TB_JobName.Text = "[c]"
              Fire(_FormManageJob._B_JobOK, "Click")
              _FormMain._LB_JobList.ClearSelected()
