@@ -3,7 +3,8 @@ Imports SoldeLia
 Imports Xunit
 
 ''' <summary>
-''' Jobs S3, S4, S6, S7, S12, S13 and S14 through FormMain and the dialogs it opens.
+''' Hosts, jobs, raw editing, local browsing, option dialogs, the result log and exit, through
+''' FormMain and the dialogs it opens.
 ''' </summary>
 Public Class FormTests
 
@@ -17,7 +18,7 @@ Public Class FormTests
   End Sub
 
   <Fact>
-  Public Sub S3_HostsAreAddedEditedAndDeleted()
+  Public Sub HostsAreAddedEditedAndDeleted()
     CopyShipped("リモートホスト.txt")
     Ui.Run(Sub()
              _ReadRmt()
@@ -44,7 +45,7 @@ Public Class FormTests
   End Sub
 
   <Fact>
-  Public Sub S4_JobsAreAddedWithTheirFilePickedEditedAndDeleted()
+  Public Sub JobsAreAddedWithTheirFilePickedEditedAndDeleted()
     Dim _Jobs As String = NewDir()
     File.WriteAllText(Path.Combine(_Jobs, "x.log"), "")
     File.WriteAllText(Path.Combine(_Jobs, "a.txt"), "")
@@ -84,7 +85,7 @@ Public Class FormTests
   End Sub
 
   <Fact>
-  Public Sub S6_RawTextIsEditedWithCtrlEnterAndAllHosts()
+  Public Sub RawTextIsEditedWithCtrlEnterAndAllHosts()
     WriteSjis("リモートホスト.txt", "a,localhost,21,u,p,/", "b,localhost,21,u,p,/")
     Dim _Def As String = Path.Combine(Dir, "def6.txt")
     File.WriteAllText(_Def, "/tmp\,PUT,a,/r" & vbCrLf)
@@ -111,7 +112,7 @@ Public Class FormTests
   End Sub
 
   <Fact>
-  Public Sub S7_LocalFolderTreeAndFileList()
+  Public Sub LocalFolderTreeAndFileList()
     Dim _Root As String = NewDir()
     Directory.CreateDirectory(Path.Combine(_Root, "sub"))
     File.WriteAllText(Path.Combine(_Root, "sub", "b.txt"), "bb")
@@ -132,7 +133,7 @@ Public Class FormTests
   End Sub
 
   <Fact>
-  Public Sub S12_OptionDialogsSetTheirOptions()
+  Public Sub OptionDialogsSetTheirOptions()
     Dim _Snd As String = NewDir()
     File.WriteAllText(Path.Combine(_Snd, "end.wav"), "")
     File.WriteAllText(Path.Combine(_Snd, "x.txt"), "")
@@ -181,7 +182,7 @@ Public Class FormTests
   End Sub
 
   <Fact>
-  Public Sub S13_ResultLogIsSavedAndCleared()
+  Public Sub ResultLogIsSavedAndCleared()
     Ui.Run(Sub()
              _FormMain._LB_ResultList.Items.Clear()
              _FormMain._AddLog("--> PASS secret")
@@ -209,7 +210,7 @@ Public Class FormTests
   End Sub
 
   <Fact>
-  Public Sub S14_ExitSavesTheSettings()
+  Public Sub ExitSavesTheSettings()
     Ui.Run(Sub()
              _LclMask = "*.csv"
              Dim _Keep As FormClosingEventHandler = Sub(s, e) e.Cancel = True

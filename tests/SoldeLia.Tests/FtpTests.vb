@@ -3,8 +3,8 @@ Imports SoldeLia
 Imports Xunit
 
 ''' <summary>
-''' Jobs S5 and S8 to S11 against pyftpdlib, through FormMain as the program joins them, and the
-''' rules they rest on.
+''' Definitions, connection, remote commands, direct and batch runs against pyftpdlib, through
+''' FormMain as the program joins them, and the rules they rest on.
 ''' </summary>
 Public Class FtpTests
   Implements IDisposable
@@ -80,7 +80,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S8_ConnectListBrowseAndDisconnect()
+  Public Sub ConnectListBrowseAndDisconnect()
     Click(_FormMain._B_Con)
     Ui.Run(Sub()
              Assert.True(_IsConnect)
@@ -105,7 +105,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S8_RefusedConnectionIsReported()
+  Public Sub RefusedConnectionIsReported()
     Ui.Run(Sub()
              _FormMain._LB_RemoteList.SelectedItem = "down"
              Fire(_FormMain._B_Con, "Click")
@@ -116,7 +116,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S9_DeleteMakeFolderAndRename()
+  Public Sub DeleteMakeFolderAndRename()
     Click(_FormMain._B_Con)
     Ui.Post(Sub() Fire(_FormMain._B_MkDirRemote, "Click"))
     Answer("作成するﾃﾞｨﾚｸﾄﾘ名を入力して下さい", "neu")
@@ -134,7 +134,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S10_DirectRunInEachMode()
+  Public Sub DirectRunInEachMode()
     Click(_FormMain._B_Con)
     Ui.Run(Sub() _WithFld = True)
     ' PUT of a file and a <DIR> folder with its subfolders
@@ -167,7 +167,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S10_MasksAndDateLimits()
+  Public Sub MasksAndDateLimits()
     File.WriteAllText(Path.Combine(_Lcl, "c.log"), "c")
     File.WriteAllText(Path.Combine(_Lcl, "n.txt"), "n")
     File.SetLastWriteTime(Path.Combine(_Lcl, "a.txt"), New Date(2020, 1, 1))
@@ -192,7 +192,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S10_MirrorUploadsSkipsAndDeletes()
+  Public Sub MirrorUploadsSkipsAndDeletes()
     File.WriteAllText(Srv("pub", "a.txt"), "old")
     File.SetLastWriteTime(Srv("pub", "a.txt"), New Date(2020, 1, 1))
     File.WriteAllText(Srv("pub", "b.txt"), "kept")
@@ -210,7 +210,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S11_BatchRunsTheJobWithVariables()
+  Public Sub BatchRunsTheJobWithVariables()
     Dim _Def As String = Path.Combine(_Lcl, "job.txt")
     File.WriteAllLines(_Def, {
       _Lcl & "\sub\,PUT,local,/pub/<v>",
@@ -243,7 +243,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S11_BatchRunsOnlyTheSelectedRows()
+  Public Sub BatchRunsOnlyTheSelectedRows()
     Dim _Def As String = Path.Combine(_Lcl, "job2.txt")
     File.WriteAllLines(_Def, {_Lcl & "\a.txt,PUT,local,/pub", _Lcl & "\sub,PUT,local,/pub"})
     WriteSjis("ジョブリスト.txt", "[k]," & _Def)
@@ -259,7 +259,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S11_TimerRepeatsTheBatch()
+  Public Sub TimerRepeatsTheBatch()
     Dim _Def As String = Path.Combine(_Lcl, "job3.txt")
     File.WriteAllLines(_Def, {_Lcl & "\a.txt,PUT,local,/pub"})
     WriteSjis("ジョブリスト.txt", "[r]," & _Def)
@@ -275,7 +275,7 @@ Public Class FtpTests
   End Sub
 
   <Fact>
-  Public Sub S5_DefinitionsAreAddedSortedEditedAndDeleted()
+  Public Sub DefinitionsAreAddedSortedEditedAndDeleted()
     Dim _Def As String = Path.Combine(_Lcl, "defs.txt")
     File.WriteAllLines(_Def, {"/x\,GET,down,/d"})
     WriteSjis("ジョブリスト.txt", "[d]," & _Def)

@@ -39,7 +39,7 @@ Public Class OzFileLBTests
   End Function
 
   <Fact>
-  Public Sub L1_ListsFoldersThenFilesAndRereadsOnSet()
+  Public Sub ListsFoldersThenFilesAndRereadsOnSet()
     Ui.Run(Sub()
              Dim _Dir As String = Nothing
              Dim _LB = NewList(_Dir)
@@ -55,7 +55,7 @@ Public Class OzFileLBTests
   End Sub
 
   <Fact>
-  Public Sub L2_FiltersByExtensionWhateverItsCase()
+  Public Sub FiltersByExtensionWhateverItsCase()
     Ui.Run(Sub()
              Dim _Dir As String = Nothing
              Dim _LB = NewList(_Dir)
@@ -66,7 +66,7 @@ Public Class OzFileLBTests
   End Sub
 
   <Fact>
-  Public Sub L3_FileOnlyAndFolderOnlyExcludeEachOther()
+  Public Sub FileOnlyAndFolderOnlyExcludeEachOther()
     Ui.Run(Sub()
              Dim _Dir As String = Nothing
              Dim _LB = NewList(_Dir)
@@ -80,7 +80,7 @@ Public Class OzFileLBTests
   End Sub
 
   <Fact>
-  Public Sub L4_SortsByExtensionOrNameOrNotAtAll()
+  Public Sub SortsByExtensionOrNameOrNotAtAll()
     Ui.Run(Sub()
              Dim _Dir As String = Nothing
              Dim _LB = NewList(_Dir)
@@ -99,7 +99,7 @@ Public Class OzFileLBTests
   End Sub
 
   <Fact>
-  Public Sub L5_BrowsesInsideZipWithShiftJisNames()
+  Public Sub BrowsesInsideZipWithShiftJisNames()
     Ui.Run(Sub()
              Dim _Dir As String = Nothing
              Dim _LB = NewList(_Dir)
@@ -127,7 +127,7 @@ Public Class OzFileLBTests
   End Sub
 
   <Fact>
-  Public Sub L6_FollowsShortcuts()
+  Public Sub FollowsShortcuts()
     Ui.Run(Sub()
              Dim _Dir As String = Nothing
              Dim _LB = NewList(_Dir)
@@ -146,7 +146,7 @@ Public Class OzFileLBTests
   End Sub
 
   <Fact>
-  Public Sub L7_SelectionReportsTheFullPath()
+  Public Sub SelectionReportsTheFullPath()
     Ui.Run(Sub()
              Dim _Dir As String = Nothing
              Dim _LB = NewList(_Dir)

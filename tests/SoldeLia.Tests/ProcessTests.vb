@@ -3,7 +3,8 @@ Imports System.Text
 Imports Xunit
 
 ''' <summary>
-''' Jobs S1 and S2: SoldeLia.exe started from its own folder, its text files beside it.
+''' Start-up and the command line: SoldeLia.exe started from its own folder, its text files
+''' beside it.
 ''' </summary>
 Public Class ProcessTests
 
@@ -40,7 +41,7 @@ Public Class ProcessTests
   End Function
 
   <Fact>
-  Public Sub S1_StartsFromBothSettingFormsAndRenamesOldFiles()
+  Public Sub StartsFromBothSettingFormsAndRenamesOldFiles()
     Dim _Job As String = Path.Combine(_Dir, "job.txt")
     File.WriteAllText(_Job, "")
     Write("ﾘﾓｰﾄﾎｽﾄ.txt", "local,localhost,21,u,p,/")
@@ -65,7 +66,7 @@ Public Class ProcessTests
   End Sub
 
   <Fact>
-  Public Sub S2_CommandLineRunsTheJobAtItsStartTime()
+  Public Sub CommandLineRunsTheJobAtItsStartTime()
     Using _Srv As New FtpServer
       Directory.CreateDirectory(Path.Combine(_Srv.Root, "pub"))
       Dim _Lcl As String = NewDir()
@@ -86,7 +87,7 @@ Public Class ProcessTests
   End Sub
 
   <Fact>
-  Public Sub S1_SecondStartAfterNoFolderWasChosenRunsItsJob()
+  Public Sub SecondStartAfterNoFolderWasChosenRunsItsJob()
     Using _Srv As New FtpServer
       Dim _Lcl As String = NewDir()
       File.WriteAllText(Path.Combine(_Lcl, "a.txt"), "a")
