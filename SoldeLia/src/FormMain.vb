@@ -1149,11 +1149,11 @@ Partial Public Class FormMain
                 SyncLock _LockObjLog '同期処理
                     If _Q_Log.Count = 0 Then Monitor.Wait(_LockObjLog) 'Waitの開始
 
-                ' The whole queue is drained on each wake, so several lines queued before a single
-                ' pulse are all shown.
-                Do While _Q_Log.Count > 0
-                    _BGW_Log.ReportProgress(0, _Q_Log.Dequeue)
-                Loop
+                    ' The whole queue is drained on each wake, so several lines queued before a
+                    ' single pulse are all shown.
+                    Do While _Q_Log.Count > 0
+                        _BGW_Log.ReportProgress(0, _Q_Log.Dequeue)
+                    Loop
                 End SyncLock
             Loop While Not _Cancel
         Catch ex As Exception
@@ -1179,9 +1179,9 @@ Partial Public Class FormMain
                 SyncLock _LockObjPrg '同期処理
                     If _Q_Prg.Count = 0 Then Monitor.Wait(_LockObjPrg) 'Waitの開始
 
-                Do While _Q_Prg.Count > 0
-                    _BGW_Prg.ReportProgress(0, _Q_Prg.Dequeue)
-                Loop
+                    Do While _Q_Prg.Count > 0
+                        _BGW_Prg.ReportProgress(0, _Q_Prg.Dequeue)
+                    Loop
                 End SyncLock
             Loop While Not _Cancel
         Catch ex As Exception

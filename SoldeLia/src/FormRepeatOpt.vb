@@ -5,12 +5,8 @@ Public Class FormRepeatOpt
 
 #Region " Initialize "
 
-    Private Shared __ENCList As New ArrayList
     Public Sub New()
         MyBase.New()
-        SyncLock __ENCList
-            __ENCList.Add(New WeakReference(Me))
-        End SyncLock
 
         '-----
         'この呼び出しは、Windows フォーム デザイナで必要です。
