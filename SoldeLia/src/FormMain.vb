@@ -880,9 +880,9 @@ Partial Public Class FormMain
     End Sub
 
     ''' <summary>
-    ''' Each call must be paired with _Fm1Resume, or the four controls stay suspended.
+    ''' Each call must be paired with _MainResume, or the four controls stay suspended.
     ''' </summary>
-    Public Sub _Fm1Suspend()
+    Public Sub _MainSuspend()
         Try
             _TV_Local.SuspendLayout()
             _LV_LocalFile.SuspendLayout()
@@ -893,7 +893,7 @@ Partial Public Class FormMain
         End Try
     End Sub
 
-    Public Sub _Fm1Resume()
+    Public Sub _MainResume()
         Try
             _TV_Local.ResumeLayout()
             _LV_LocalFile.ResumeLayout()
@@ -904,14 +904,14 @@ Partial Public Class FormMain
         End Try
     End Sub
 
-    Public Sub _Fm1Txt(ByVal _Str As String)
+    Public Sub _MainTxt(ByVal _Str As String)
         Try
             Me.Text = _Str
         Catch ex As Exception
             _LogOut(ex)
         End Try
     End Sub
-    Public Sub _Fm1Sts(ByVal _Str As String)
+    Public Sub _MainSts(ByVal _Str As String)
         Try
             _StsMsg.Text = _Str
         Catch ex As Exception

@@ -369,8 +369,7 @@ Partial Module Module1
         End If
       Next
       ' Runs after parsing so the replace-variable form shows the variables just read.
-      Call _SetFrm8()
-      ' Form8の初期化
+      Call _RplSet()
       _AppPath = Application.StartupPath
       If Not _AppPath.EndsWith("\") Then
         _AppPath = _AppPath & "\"
@@ -432,11 +431,11 @@ Partial Module Module1
                   _CurDef(0) = _Wk
                 Case 8 ' 8行目=ローカルファイル
                   _CurLclFile = _Wk
-                Case 9 ' 9行目=Form1の左位置
+                Case 9 ' 9行目=FormMainの左位置
                   ' Values are converted implicitly from text, so a non-numeric entry here or in
                   ' the size and splitter lines throws and stops startup.
                   _LocX = _Wk
-                Case 10 ' 10行目Form1の上位置
+                Case 10 ' 10行目FormMainの上位置
                   _LocY = _Wk
                 Case 11 ' 11行目ローカル日付制限
                   If _Wk.ToUpper = "NONE" Then
@@ -465,25 +464,25 @@ Partial Module Module1
                 Case 13 ' 13行目フォルダーを含む
                   _WithFld = _Wk
                   _FormOpt._ChkB_WithFolder.Checked = _WithFld
-                Case 14 ' 14行目Form1のWidth
+                Case 14 ' 14行目FormMainのWidth
                   _FormMain.Width = _Wk
-                Case 15 ' 15行目Form1のHeight
+                Case 15 ' 15行目FormMainのHeight
                   _FormMain.Height = _Wk
-                Case 16 ' 16行目Form1のSplitterDistance02
+                Case 16 ' 16行目FormMainのSplitterDistance02
                   _FormMain._SC02.SplitterDistance = _Wk
-                Case 17 ' 17行目Form1のSplitterDistance10
+                Case 17 ' 17行目FormMainのSplitterDistance10
                   _FormMain._SC10.SplitterDistance = _Wk
-                Case 18 ' 18行目Form1のSplitterDistance03
+                Case 18 ' 18行目FormMainのSplitterDistance03
                   _FormMain._SC03.SplitterDistance = _Wk
                 Case 19 ' 19行目サウンドファイル
                   _SundFile = _Wk
                 Case 20 ' 20行目移動サウンド
                   _MoveSound = _Wk
-                Case 21 ' 21行目Form1のSplitterDistance04
+                Case 21 ' 21行目FormMainのSplitterDistance04
                   _FormMain._SC04.SplitterDistance = _Wk
-                Case 22 ' 22行目Form1のSplitterDistance05
+                Case 22 ' 22行目FormMainのSplitterDistance05
                   _FormMain._SC05.SplitterDistance = _Wk
-                Case 23 ' 23行目Form1のSplitterDistance07
+                Case 23 ' 23行目FormMainのSplitterDistance07
                   _FormMain._SC07.SplitterDistance = _Wk
               End Select
             End If
@@ -1147,7 +1146,7 @@ Partial Module Module1
 
   Public Sub _IniWrt()
     Try
-      ' フォーム8で作った内容をファイルに書き込む
+      ' FormIniEditで作った内容をファイルに書き込む
       If _FormIniEdit._RTB_IniText.Text <> "" Then
         Using _Writer As New StreamWriter(_WkFile, False, Encoding.GetEncoding(932))
           ' Writes the editor text without its final character, followed by a line ending.
@@ -2660,7 +2659,7 @@ Partial Module Module1
     End Try
   End Function ' _GetCode()
 
-  Public Sub _ClrFrm8()
+  Public Sub _RplClr()
     Try
       _FormReplaceVar._TB_N_01.Text = ""
       _FormReplaceVar._TB_N_02.Text = ""
@@ -2707,13 +2706,13 @@ Partial Module Module1
     End Try
   End Sub
 
-  Public Sub _SetFrm8()
+  Public Sub _RplSet()
     Try
       Dim _II As Integer
       If _RplCnt < 0 Then
         Exit Sub
       End If
-      Call _ClrFrm8()
+      Call _RplClr()
       ' Only the first ten variables get a text box, but later ones are still used by _RplFile.
       For _II = 0 To _RplCnt
         Select Case _II

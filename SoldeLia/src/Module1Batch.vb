@@ -36,7 +36,7 @@ Partial Module Module1
     End Try
     Try
       If Not _IsConnect Then
-        _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._Fm1Sts), "*** <<警告>> 接続できません <" & _CurRmtHst & ">")
+        _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._MainSts), "*** <<警告>> 接続できません <" & _CurRmtHst & ">")
         _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._AddLog), " *** 接続できません <" & _CurRmtHst & "><" & _CurAdr & "><" & _CurPort & ">")
       End If
     Catch _Ex As Exception
@@ -111,7 +111,7 @@ Partial Module Module1
       Dim _Files() As String = Directory.GetFiles(_Dir)
       Array.Sort(_Dirs)
       Array.Sort(_Files)
-      _FormMain._Fm1Suspend()
+      _FormMain._MainSuspend()
       _FormMain._LVLclClr()
       If Path.GetPathRoot(_Dir).TrimEnd("\"c, "/"c) <> _Dir.TrimEnd("\"c, "/"c) Then
         _FormMain._LVLclAdd("..", "<DIR>", "", 0)
@@ -125,7 +125,7 @@ Partial Module Module1
         End If
       Next
       _FormMain._LVLclCHW()
-      _FormMain._Fm1Resume()
+      _FormMain._MainResume()
     Catch _Ex As Exception
       Call _LogOut(_Ex)
     End Try
@@ -197,7 +197,7 @@ Partial Module Module1
       Dim _Rmt As String = _RplFile(_Def._Rmt)
       Dim _Msg As String = "<" & _Loc & ">" & _Def._Ope & "<" & _Def._Hst & "><" & _Rmt & ">"
       _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._AddLog), " *** 定義開始 " & _Msg)
-      _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._Fm1Sts), "*** " & _Def._Ope & "開始")
+      _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._MainSts), "*** " & _Def._Ope & "開始")
       If Not _IsConnect OrElse _BatHst <> _Def._Hst Then
         If _IsConnect Then
           Call _DisCon()
@@ -271,8 +271,8 @@ Partial Module Module1
       _FormMain.Invoke(New _DlgStrStr(AddressOf _FormMain._BtnTxt), "_B_BatExec", "バッチ実行")
       _FormMain.Invoke(New _DlgStrCol(AddressOf _FormMain._BtnCol), "_B_BatExec", SystemColors.Control)
       _FormMain.Invoke(New _DlgStrBool(AddressOf _FormMain._BtnEnb), "_B_DirectExec", True)
-      _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._Fm1Txt), "SoldeLia " & _CurVer)
-      _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._Fm1Sts), "*** ﾊﾞｯﾁ実行終了")
+      _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._MainTxt), "SoldeLia " & _CurVer)
+      _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._MainSts), "*** ﾊﾞｯﾁ実行終了")
       _FormMain.Invoke(New _DlgStr(AddressOf _FormMain._AddLog), " *** ﾊﾞｯﾁ実行終了")
       If _MoveSound AndAlso _SundFile <> "" Then
         _Player = New SoundPlayer(_SundFile)

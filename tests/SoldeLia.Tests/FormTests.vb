@@ -141,7 +141,7 @@ Public Class FormTests
              _RplCnt = 0
              _RplName = New String() {"<day>"}
              _RplValue = New String() {"1"}
-             _SetFrm8()
+             _RplSet()
              Fire(_FormMain._B_Setting, "Click")
              _FormOpt._ChkB_WithFolder.Checked = True
              _FormOpt._ChkB_Sound.Checked = True
