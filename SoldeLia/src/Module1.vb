@@ -390,7 +390,7 @@ Partial Module Module1
         _FormMain._StsMsg.Text = "*** SoldeLia.txt読込中"
         Dim _Str1 As String
         Dim _Str2 As String
-        Dim _Loop As Boolean
+        Dim _KeyValue As Boolean
         Using _Reader As New StreamReader(_AppPath & "SoldeLia.txt", Encoding.GetEncoding(932))
           Dim _Cnt As Integer = 1
           Do
@@ -401,7 +401,7 @@ Partial Module Module1
               ' read again below as Key=value lines, and anything else is read by position. Blank
               ' lines still advance the position counter.
               If _Cnt = 1 AndAlso _Wk.StartsWith("Left=") Then
-                _Loop = True
+                _KeyValue = True
                 Exit Do
               End If
               Select Case _Cnt
@@ -492,7 +492,7 @@ Partial Module Module1
             End If
           Loop
         End Using
-        If _Loop Then
+        If _KeyValue Then
           Using _Reader2 As New StreamReader(_AppPath & "\SoldeLia.txt", Encoding.GetEncoding(932))
             Do While _Reader2.Peek >= 0
               _Wk = Trim(_Reader2.ReadLine)
@@ -698,7 +698,7 @@ Partial Module Module1
   ''' </summary>
   Public Sub _RmtMod()
     Try
-      Dim _Const As Integer
+      Dim _II As Integer
       ' リモートホスト情報ファイル更新・登録
       If _NewRmt Then
         ' 新規登録
@@ -718,16 +718,16 @@ Partial Module Module1
         _RmtAry(_Max1)._Root = "/"
       Else
         ' 更新
-        For _Const = 1 To _Max1
+        For _II = 1 To _Max1
           ' The name match is case-sensitive and only the first duplicate is updated. If none
           ' matches, the file is rewritten unchanged.
-          If _RmtAry(_Const)._Name = _CurRmtHst Then
-            _RmtAry(_Const)._Name = Trim(_FormManageRemort._TB_RemoteName.Text)
-            _RmtAry(_Const)._Adr = Trim(_FormManageRemort._TB_RemoteAddress.Text)
-            _RmtAry(_Const)._Port = Trim(_FormManageRemort._TB_RemotePort.Text)
-            _RmtAry(_Const)._Usr = Trim(_FormManageRemort._TB_RemoteUser.Text)
-            _RmtAry(_Const)._Pass = Trim(_FormManageRemort._TB_RemotePass.Text)
-            _RmtAry(_Const)._Root = Trim(_FormManageRemort._TB_RemoteRoot.Text)
+          If _RmtAry(_II)._Name = _CurRmtHst Then
+            _RmtAry(_II)._Name = Trim(_FormManageRemort._TB_RemoteName.Text)
+            _RmtAry(_II)._Adr = Trim(_FormManageRemort._TB_RemoteAddress.Text)
+            _RmtAry(_II)._Port = Trim(_FormManageRemort._TB_RemotePort.Text)
+            _RmtAry(_II)._Usr = Trim(_FormManageRemort._TB_RemoteUser.Text)
+            _RmtAry(_II)._Pass = Trim(_FormManageRemort._TB_RemotePass.Text)
+            _RmtAry(_II)._Root = Trim(_FormManageRemort._TB_RemoteRoot.Text)
             Exit For
           End If
         Next
@@ -736,14 +736,14 @@ Partial Module Module1
       ' Rewrites the whole file from the array, then re-reads it so the list and _Max1 match the
       ' file.
       Using _Writer As New StreamWriter(_AppPath & "リモートホスト.txt", False, Encoding.GetEncoding(932))
-        For _Const = 1 To _Max1
+        For _II = 1 To _Max1
           _Writer.WriteLine( _
-                            _RmtAry(_Const)._Name & "," & _
-                            _RmtAry(_Const)._Adr & "," & _
-                            _RmtAry(_Const)._Port & "," & _
-                            _RmtAry(_Const)._Usr & "," & _
-                            _RmtAry(_Const)._Pass & "," & _
-                            _RmtAry(_Const)._Root _
+                            _RmtAry(_II)._Name & "," & _
+                            _RmtAry(_II)._Adr & "," & _
+                            _RmtAry(_II)._Port & "," & _
+                            _RmtAry(_II)._Usr & "," & _
+                            _RmtAry(_II)._Pass & "," & _
+                            _RmtAry(_II)._Root _
                           )
         Next
       End Using
@@ -756,31 +756,31 @@ Partial Module Module1
 
   Public Sub _RmtDelete()
     Try
-      Dim _Const As Integer
-      For _Const = 1 To _Max1
+      Dim _II As Integer
+      For _II = 1 To _Max1
         ' The entry is blanked rather than removed. Blank names are skipped when writing and the
         ' re-read compacts the array. Only the first of duplicate names goes.
-        If _RmtAry(_Const)._Name = _CurRmtHst Then
-          _RmtAry(_Const)._Name = ""
-          _RmtAry(_Const)._Adr = ""
-          _RmtAry(_Const)._Port = ""
-          _RmtAry(_Const)._Usr = ""
-          _RmtAry(_Const)._Pass = ""
-          _RmtAry(_Const)._Root = ""
+        If _RmtAry(_II)._Name = _CurRmtHst Then
+          _RmtAry(_II)._Name = ""
+          _RmtAry(_II)._Adr = ""
+          _RmtAry(_II)._Port = ""
+          _RmtAry(_II)._Usr = ""
+          _RmtAry(_II)._Pass = ""
+          _RmtAry(_II)._Root = ""
           Exit For
         End If
       Next
       _FormMain._StsMsg.Text = "*** リモートホスト.txt出力中"
       Using _Writer As New StreamWriter(_AppPath & "リモートホスト.txt", False, Encoding.GetEncoding(932))
-        For _Const = 1 To _Max1
-          If _RmtAry(_Const)._Name <> "" Then
+        For _II = 1 To _Max1
+          If _RmtAry(_II)._Name <> "" Then
             _Writer.WriteLine( _
-                              _RmtAry(_Const)._Name & "," & _
-                              _RmtAry(_Const)._Adr & "," & _
-                              _RmtAry(_Const)._Port & "," & _
-                              _RmtAry(_Const)._Usr & "," & _
-                              _RmtAry(_Const)._Pass & "," & _
-                              _RmtAry(_Const)._Root _
+                              _RmtAry(_II)._Name & "," & _
+                              _RmtAry(_II)._Adr & "," & _
+                              _RmtAry(_II)._Port & "," & _
+                              _RmtAry(_II)._Usr & "," & _
+                              _RmtAry(_II)._Pass & "," & _
+                              _RmtAry(_II)._Root _
                               )
           End If
         Next
@@ -832,7 +832,7 @@ Partial Module Module1
       If _CurDef.Length <> 1 Then
         Exit Sub
       End If
-      Dim _Const As Integer
+      Dim _II As Integer
       ' ジョブリスト定義情報ファイル更新・登録
       If _NewDef Then
         _JobAry(_Max2)._Ttl = Trim(_FormManageJob._TB_JobName.Text)
@@ -847,18 +847,18 @@ Partial Module Module1
           ' 何もしない
         End Using
       Else
-        For _Const = 1 To _Max2
-          If _JobAry(_Const)._File = _CurDef(0) Then
-            _JobAry(_Const)._Ttl = Trim(_FormManageJob._TB_JobName.Text)
-            _JobAry(_Const)._File = Trim(_FormManageJob._TB_JobFile.Text)
+        For _II = 1 To _Max2
+          If _JobAry(_II)._File = _CurDef(0) Then
+            _JobAry(_II)._Ttl = Trim(_FormManageJob._TB_JobName.Text)
+            _JobAry(_II)._File = Trim(_FormManageJob._TB_JobFile.Text)
             Exit For
           End If
         Next
       End If
       _FormMain._StsMsg.Text = "*** ジョブリスト.txt出力中"
       Using _Writer As New StreamWriter(_AppPath & "ジョブリスト.txt", False, Encoding.GetEncoding(932))
-        For _Const = 1 To _Max2
-          _Writer.WriteLine(_JobAry(_Const)._Ttl & "," & _JobAry(_Const)._File)
+        For _II = 1 To _Max2
+          _Writer.WriteLine(_JobAry(_II)._Ttl & "," & _JobAry(_II)._File)
         Next
       End Using
       _FormMain._StsMsg.Text = "*** ジョブリスト.txt出力終了"
@@ -870,22 +870,22 @@ Partial Module Module1
 
   Public Sub _JobDelete()
     Try
-      Dim _Const As Integer
+      Dim _II As Integer
       If _CurDef.Length <> 1 Then
         Exit Sub
       End If
-      For _Const = 1 To _Max2
-        If _JobAry(_Const)._File = _CurDef(0) Then
-          _JobAry(_Const)._Ttl = ""
-          _JobAry(_Const)._File = ""
+      For _II = 1 To _Max2
+        If _JobAry(_II)._File = _CurDef(0) Then
+          _JobAry(_II)._Ttl = ""
+          _JobAry(_II)._File = ""
           Exit For
         End If
       Next
       _FormMain._StsMsg.Text = "*** ジョブリスト.txt出力中"
       Using _Writer As New StreamWriter(_AppPath & "ジョブリスト.txt", False, Encoding.GetEncoding(932))
-        For _Const = 1 To _Max2
-          If _JobAry(_Const)._Ttl <> "" Then
-            _Writer.WriteLine(_JobAry(_Const)._Ttl & "," & _JobAry(_Const)._File)
+        For _II = 1 To _Max2
+          If _JobAry(_II)._Ttl <> "" Then
+            _Writer.WriteLine(_JobAry(_II)._Ttl & "," & _JobAry(_II)._File)
           End If
         Next
       End Using
@@ -909,11 +909,11 @@ Partial Module Module1
 
       _Max3 = 0
       Dim _Str As String
-      Dim _Const As Integer
-      For _Const = 0 To _CurDef.Length - 1
-        If Trim(_CurDef(_Const)) <> "" AndAlso File.Exists(_CurDef(_Const)) Then
-          _FormMain._StsMsg.Text = "*** " & _CurDef(_Const) & "読込中"
-          Using _Reader As New StreamReader(_CurDef(_Const), Encoding.GetEncoding(932))
+      Dim _II As Integer
+      For _II = 0 To _CurDef.Length - 1
+        If Trim(_CurDef(_II)) <> "" AndAlso File.Exists(_CurDef(_II)) Then
+          _FormMain._StsMsg.Text = "*** " & _CurDef(_II) & "読込中"
+          Using _Reader As New StreamReader(_CurDef(_II), Encoding.GetEncoding(932))
             Do While _Reader.Peek >= 0
               _Str = _Reader.ReadLine
               If Trim(_Str) <> "" Then
@@ -938,7 +938,7 @@ Partial Module Module1
               End If
             Loop
           End Using
-          _FormMain._StsMsg.Text = "*** " & _CurDef(_Const) & "読込終了"
+          _FormMain._StsMsg.Text = "*** " & _CurDef(_II) & "読込終了"
         End If
       Next
       ' When no rows are read, _MakDefList is not called and the list keeps showing its previous
@@ -960,7 +960,7 @@ Partial Module Module1
         Exit Sub
       End If
 
-      Dim _Const As Integer
+      Dim _II As Integer
       _FormMain._StsMsg.Text = "*** 定義更新開始"
       ' ListView row n is taken to be _DefAry(n + 1), so the rows must stay in array order. With
       ' nothing selected, SelectedItems(0) throws and nothing is saved.
@@ -969,12 +969,12 @@ Partial Module Module1
       _DefAry(_FormMain._LV_DefList.SelectedItems(0).Index + 1)._Hst = _FormManageDef._TB_DefRemoteHost.Text
       _DefAry(_FormMain._LV_DefList.SelectedItems(0).Index + 1)._Rmt = _FormManageDef._TB_DefRemoteDir.Text
       Using _Writer As New StreamWriter(_CurDef(0), False, Encoding.GetEncoding(932))
-        For _Const = 1 To _Max3
+        For _II = 1 To _Max3
           _Writer.WriteLine( _
-                            _DefAry(_Const)._Loc & "," & _
-                            _DefAry(_Const)._Ope & "," & _
-                            _DefAry(_Const)._Hst & "," & _
-                            _DefAry(_Const)._Rmt _
+                            _DefAry(_II)._Loc & "," & _
+                            _DefAry(_II)._Ope & "," & _
+                            _DefAry(_II)._Hst & "," & _
+                            _DefAry(_II)._Rmt _
                           )
         Next
       End Using
@@ -993,22 +993,22 @@ Partial Module Module1
       If _CurDef(0) = "" Then
         Exit Sub
       End If
-      Dim _Const As Integer
+      Dim _II As Integer
       _FormMain._StsMsg.Text = "*** 定義削除開始"
       _DefAry(_FormMain._LV_DefList.SelectedItems(0).Index + 1)._Ope = ""
       _DefAry(_FormMain._LV_DefList.SelectedItems(0).Index + 1)._Loc = ""
       _DefAry(_FormMain._LV_DefList.SelectedItems(0).Index + 1)._Hst = ""
       _DefAry(_FormMain._LV_DefList.SelectedItems(0).Index + 1)._Rmt = ""
       Using _Writer As New StreamWriter(_CurDef(0), False, Encoding.GetEncoding(932))
-        For _Const = 1 To _Max3
+        For _II = 1 To _Max3
           ' Rows with an empty operation are dropped when writing. This removes the blanked row
           ' and any other row that lacks an operation.
-          If _DefAry(_Const)._Ope <> "" Then
+          If _DefAry(_II)._Ope <> "" Then
             _Writer.WriteLine( _
-                              _DefAry(_Const)._Loc & "," & _
-                              _DefAry(_Const)._Ope & "," & _
-                              _DefAry(_Const)._Hst & "," & _
-                              _DefAry(_Const)._Rmt _
+                              _DefAry(_II)._Loc & "," & _
+                              _DefAry(_II)._Ope & "," & _
+                              _DefAry(_II)._Hst & "," & _
+                              _DefAry(_II)._Rmt _
                             )
           End If
         Next
@@ -1028,7 +1028,7 @@ Partial Module Module1
       If _CurDef(0) = "" Then
         Exit Sub
       End If
-      Dim _Const As Integer
+      Dim _II As Integer
       _FormMain._StsMsg.Text = "*** 定義追加開始"
       _Max3 = _Max3 + 1
       ReDim Preserve _DefAry(_Max3)
@@ -1063,12 +1063,12 @@ Partial Module Module1
       End If
       _DefAry(_Max3)._Hst = _CurRmtHst
       Using _Writer As New StreamWriter(_CurDef(0), False, Encoding.GetEncoding(932))
-        For _Const = 1 To _Max3
+        For _II = 1 To _Max3
           _Writer.WriteLine( _
-                            _DefAry(_Const)._Loc & "," & _
-                            _DefAry(_Const)._Ope & "," & _
-                            _DefAry(_Const)._Hst & "," & _
-                            _DefAry(_Const)._Rmt _
+                            _DefAry(_II)._Loc & "," & _
+                            _DefAry(_II)._Ope & "," & _
+                            _DefAry(_II)._Hst & "," & _
+                            _DefAry(_II)._Rmt _
                           )
         Next
       End Using
