@@ -371,19 +371,12 @@ Public Class OzFileLB
                 If FList.Count > 0 Then
                     For Each AddStr In FList
                         If AddStr.Substring(0, 1) = " " Then
-                            '側に括弧をつけてフォルダ表示
-                            FStr = AddStr.Substring(1, AddStr.Length - 2)
                             '頭に括弧をつけてフォルダ表示
                             FStr = "[" & IO.Path.GetFileName(AddStr) & "]"
                         Else
-                            If _SortExt = True Then
-                                FStr = AddStr.Substring(AddStr.IndexOf("\\") + 1)
-                                ' GetFileName drops everything up to the last backslash, so
-                                ' ".txt\\C:\data\a.txt" shows as "a.txt".
-                                FStr = System.IO.Path.GetFileName(AddStr)
-                            Else
-                                FStr = System.IO.Path.GetFileName(AddStr)
-                            End If
+                            ' GetFileName drops everything up to the last backslash, so the
+                            ' extension-sorted ".txt\\C:\data\a.txt" shows as "a.txt".
+                            FStr = System.IO.Path.GetFileName(AddStr)
                         End If
                         Me.Items.Add(FStr)
                     Next AddStr
