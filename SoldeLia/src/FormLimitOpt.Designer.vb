@@ -169,7 +169,6 @@ Partial Class FormLimitOpt
         'FormLimitOpt
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(5, 12)
-        Me.AutoSize = True
         Me.ClientSize = New System.Drawing.Size(270, 139)
         Me.ControlBox = False
         Me.Controls.Add(Me._TB_Remote_Mask)

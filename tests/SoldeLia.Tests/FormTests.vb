@@ -160,6 +160,7 @@ Public Class FormTests
              Assert.Equal(0.0, _Tr1)
              _Tr2 = 0
              Fire(_FormOpt._B_Limit, "Click")
+             Assert.True(_FormLimitOpt._B_OK.Top >= _FormLimitOpt._ChkB_Remote_Date_Today.Bottom)
              _FormLimitOpt._TB_Local_Mask.Text = "*.txt"
              _FormLimitOpt._ChkB_Remote_Date_Today.Checked = True
              Fire(_FormLimitOpt._B_OK, "Click")
